@@ -90,9 +90,9 @@ Public Class Form1
         If x < 1 Then Label3.Visible = True
         If vga = True Then Label3.Visible = True
         If s320 = True Then Label3.Visible = False
-        PictureBox1.Width = Me.Width
-        PictureBox1.Height = Me.Height
-        Label3.Top = Me.Height - Label3.Height - 4
+        PictureBox1.Width = Me.ClientSize.Width
+        PictureBox1.Height = Me.ClientSize.Height
+        Label3.Top = Me.ClientSize.Height - Label3.Height - 4
 
         ' Scale factor against the 240 px wide designer layout, for example vga puts Label4.Top at
         ' 155*2 = 310.

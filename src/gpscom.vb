@@ -54,6 +54,8 @@ Module gpscom
     ''' </summary>
     Sub gpsstart(ByVal port)
         On Error Resume Next
+        ' With no port chosen, the name would stay SerialPort's default and that port would open.
+        If port = "" Then Exit Sub
         gps1.PortName = port
         gps1.ReadTimeout = 5000
         gps1.BaudRate = 57600
