@@ -49,7 +49,10 @@ Public MustInherit Class Helfer
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then f.Close() : f.Dispose()
+        ' The designer made the timers outside the form's components, so they outlive it.
+        f.Timer1.Enabled = False
+        f.Timer2.Enabled = False
+        f.Close()
         gps1.Close()
     End Sub
 End Class

@@ -45,7 +45,7 @@ Public Class Jobs
     <Fact>
     Public Sub DisplayTest_drawsASweepThenClearsMax()
         Starte()
-        tx1.Enabled = False
+        tx1.Enabled = False : nn = 0
         f.MenuItem5.PerformClick()
         Assert.Equal(100, nn)
         Assert.Equal(0, f.max)
