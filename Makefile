@@ -12,7 +12,7 @@ build:
 
 test: build
 	setsid stubs/gpsfeed.sh /tmp/gpstest stubs/track.nmea & \
-	$(RUN) $(XUNIT) tests/bin/Debug/net48/GPSHoehe.Tests.dll -parallel none -noshadow; \
+	MONO_REGISTRY_PATH=$(CURDIR)/tests/bin/registry $(RUN) $(XUNIT) tests/bin/Debug/net48/GPSHoehe.Tests.dll -parallel none -noshadow; \
 	r=$$?; kill -TERM -$$!; exit $$r
 
 start: build

@@ -74,6 +74,6 @@ Module cerun501
     End Sub
 
     Sub Shellx(ByVal datei As String, ByVal args As String)
-        Process.Start(New ProcessStartInfo(datei, args) With {.UseShellExecute = False})
+        Process.Start(datei, args)
     End Sub
 End Module
