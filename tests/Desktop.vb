@@ -29,6 +29,16 @@ Public Class Desktop
     End Sub
 
     <Fact>
+    Public Sub ProgramInfo_showsNameAndVersion()
+        Starte()
+        Dim text As String = Nothing
+        ' Mono's message box keeps its text in this field.
+        ImDialog(Of Form)(Sub(d) text = d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d))
+        f.MenuItem9.PerformClick()
+        Assert.Equal("GPS Altimeter" & vbCrLf & "Version 1.9.1", text)
+    End Sub
+
+    <Fact>
     Public Sub MailAndWebSite_reachTheDesktopsOpener()
         Dim log = Programm("xdg-open")
         Environment.SetEnvironmentVariable("PATH", ordner & ":" & Environment.GetEnvironmentVariable("PATH"))

@@ -31,11 +31,11 @@ Public MustInherit Class Helfer
         Return True
     End Function
 
-    ''' <summary>Fills in the dialog of type T, once it is open, and closes it.</summary>
+    ''' <summary>Fills in the dialog of type T over Form1, once it is open, and closes it.</summary>
     Protected Sub ImDialog(Of T As Form)(ByVal eingabe As Action(Of T))
         Dim uhr As New Timer With {.Interval = 100}
         AddHandler uhr.Tick, Sub()
-                                 Dim d = Application.OpenForms.OfType(Of T).FirstOrDefault
+                                 Dim d = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(o) o IsNot f)
                                  If d Is Nothing Then Exit Sub
                                  uhr.Stop()
                                  eingabe(d)
