@@ -1,5 +1,5 @@
 ''' <summary>
-''' Starts Form1 as the program does, on settings.txt as each test leaves it, and drives it.
+''' Starts Form1 as the program does, each test from no settings.txt, and drives it.
 ''' </summary>
 Public MustInherit Class Helfer
     Implements IDisposable
