@@ -11,9 +11,10 @@ build:
 	dotnet build tests/GPSHoehe.Tests.vbproj
 
 test: build
-	setsid stubs/gpsfeed.sh /tmp/gpstest stubs/track.nmea & \
+	setsid stubs/gpsfeed.sh /tmp/gpstest stubs/track.nmea & a=$$!; \
+	setsid stubs/gpsfeed.sh /tmp/gpssued tests/sued.nmea & b=$$!; \
 	MONO_REGISTRY_PATH=$(CURDIR)/tests/bin/registry $(RUN) $(XUNIT) tests/bin/Debug/net48/GPSHoehe.Tests.dll -parallel none -noshadow; \
-	r=$$?; kill -TERM -$$!; exit $$r
+	r=$$?; kill -TERM -$$a -$$b; exit $$r
 
 start: build
 	setsid stubs/gpsfeed.sh /tmp/gps0 stubs/track.nmea & \

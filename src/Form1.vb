@@ -249,6 +249,7 @@ Public Class Form1
             ' dat holds 401 entries (0 to 400), which covers the 380 px of the x = 2 layout.
             If nn > 190 And x = 1 Then nn = 0
             If nn > 380 And x = 2 Then nn = 0
+            If nn > 252 And x = 1.33 Then nn = 0
             For i2 = 0 To nn
                 ' Bar height grows with the natural log of the height, so both low and high values
                 ' stay on screen. For example, 1000 at x = 1 gives ln 1000 = 6.91, /5 = 1.38, *30
@@ -258,6 +259,7 @@ Public Class Form1
             Next
         End If
         g.Dispose()
+        drawFont.Dispose() : drawFont2.Dispose() : drawFont3.Dispose() : drawBrush.Dispose() : drawBrush2.Dispose() : pen.Dispose()
         ' Every call allocates a new full-size Bitmap; forcing a collection reclaims the previous
         ' one each tick.
         GC.Collect()
@@ -273,12 +275,13 @@ Public Class Form1
         ' lets enabled timers tick in between.
         For m = 0 To 200 Step 2
             printxx(m * 50 * 3, "Max: " & max)
-            If m > max Then max = m
+            If m * 50 * 3 > max Then max = m * 50 * 3
             Application.DoEvents()
         Next
 
         ' Clear the demo values so real readings start from zero.
         max = 0
+        nn = 0
         printxx(0)
         tx1.Enabled = ty1
         tx2.Enabled = ty2
@@ -350,8 +353,8 @@ Public Class Form1
             End If
 
             Dim speed As Object = datb(9)
-            ' hx is datb(9) times the unit factor, rounded, with hhh added after the conversion.
-            hx = FormatNumber((speed) * s, 0) + hhh
+            ' hx is datb(9) plus hhh times the unit factor, rounded.
+            hx = FormatNumber((speed + hhh) * s, 0)
             Dim dd
             dd = "Breite: " & data(3) & ", "
             dd = dd + "Länge: " & data(5) & cr
@@ -373,7 +376,7 @@ Public Class Form1
             End If
 
             Dim speed As Object = datb(9)
-            hx = FormatNumber((speed) * s, 0) + hhh
+            hx = FormatNumber((speed + hhh) * s, 0)
             Dim dd
             dd = "Lat: " & data(3) & ", "
             dd = dd + "Lon: " & data(5) & cr

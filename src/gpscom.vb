@@ -62,7 +62,7 @@ Module gpscom
         gps1.DataBits = 8
         gps1.Parity = IO.Ports.Parity.None
         gps1.Handshake = IO.Ports.Handshake.None
-        gps1.StopBits = IO.Ports.StopBits.One Or IO.Ports.StopBits.OnePointFive
+        gps1.StopBits = IO.Ports.StopBits.One
         gps1.Open()
         ' kk holds the current culture's decimal separator, so the receiver's dot-separated
         ' numbers can be converted with CDbl below.
@@ -91,6 +91,9 @@ Module gpscom
                     ' Longitude has three degree digits, so 01131.0000 gives 11 + 310000/600000 =
                     ' 11.5167.
                     data(5) = FormatNumber((CDbl(Mid(datz(0), 1, 3)) + ((CDbl(Mid(datz(0), 4, 2) & datz(1)) / 600000))), 8)
+                    ' South and west are negative.
+                    If data(4) = "S" Then data(3) = "-" & data(3)
+                    If data(6) = "W" Then data(5) = "-" & data(5)
                     data(7) = CDbl(Replace(data(7), ".", kk))
                     data(1) = (Mid(data(1), 1, 2) & ":" & Mid(data(1), 3, 2) & ":" & Mid(data(1), 5, 2))
                     ' The date field is ddmmyy and is reordered into year, month and day for

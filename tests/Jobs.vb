@@ -47,9 +47,20 @@ Public Class Jobs
         Starte()
         tx1.Enabled = False : nn = 0
         f.MenuItem5.PerformClick()
-        Assert.Equal(100, nn)
+        Assert.Equal(0, nn)
         Assert.Equal(0, f.max)
         Assert.False(tx1.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub History_wrapsAtTheEndOfTheBaselineOfThe320Layout()
+        Starte()
+        tx1.Enabled = False : nn = 0 : s320 = True
+        For i = 1 To 260
+            f.printxx("500")
+        Next
+        s320 = False
+        Assert.Equal(7, nn)
     End Sub
 
     <Fact>

@@ -2,8 +2,8 @@ Imports System.Globalization
 Imports System.Threading
 
 ''' <summary>
-''' The receiver stand-in (stubs/gpsfeed.sh) feeds stubs/track.nmea to /tmp/gpstest while the
-''' tests run, as `make test` starts it.
+''' The receiver stand-in (stubs/gpsfeed.sh) feeds stubs/track.nmea to /tmp/gpstest and
+''' tests/sued.nmea to /tmp/gpssued while the tests run, as `make test` starts it.
 ''' </summary>
 Public Class Live
     Inherits Helfer
@@ -26,6 +26,17 @@ Public Class Live
         Assert.Contains(datum, f.Label3.Text)
         Assert.InRange(f.max, 645, 657)
         Assert.True(sx)
+    End Sub
+
+    <Fact>
+    Public Sub SerialReceiver_showsSouthAndWestAsNegativeAndTheOffsetInFeet()
+        ' The position is 33.45 S, 70.67 W at 500 m, and 600 m are 1969 ft.
+        comport = "/tmp/gpssued" : checkport = False : hhh = 100 : m6 = True
+        Starte()
+        Assert.True(Warte(Function() f.Label3.Text.Contains("Altitude: 1969 ft."), 40))
+        Assert.Contains("Lat: -33.45", f.Label3.Text)
+        Assert.Contains("Lon: -70.66", f.Label3.Text)
+        Assert.Equal(IO.Ports.StopBits.One, gps1.StopBits)
     End Sub
 
     <Fact>
