@@ -352,16 +352,16 @@ Public Class Form1
                 Label3.Text = "Bitte stellen Sie den COM Port ein. Siehe Menü > GPS Port."
             End If
 
-            Dim speed As Object = datb(9)
+            Dim HH As Object = datb(9)
             ' hx is datb(9) plus hhh times the unit factor, rounded.
-            hx = FormatNumber((speed + hhh) * s, 0)
+            hx = FormatNumber((HH + hhh) * s, 0)
             Dim dd
             dd = "Breite: " & data(3) & ", "
             dd = dd + "Länge: " & data(5) & cr
             dd = dd + "Höhe: " & hx & u & " "
 
-            Dim speed2x As Object = data(7)
-            Dim speedx As Double = FormatNumber((speed2x * speed2), 1)
+            Dim speed As Object = data(7)
+            Dim speedx As Double = FormatNumber((speed * speed2), 1)
             If m = False Then dd = dd & "Geschwindigk.: " & speedx & " km/h" & cr
             If m = True Then dd = dd & "Geschwindigk.: " & speedx & " MPH" & cr
             dd = dd & "Zeit: " & timex & cr
@@ -375,16 +375,16 @@ Public Class Form1
                 Label3.Text = "Please set a valid GPS Port. See Menu > GPS Port."
             End If
 
-            Dim speed As Object = datb(9)
-            hx = FormatNumber((speed + hhh) * s, 0)
+            Dim HH As Object = datb(9)
+            hx = FormatNumber((HH + hhh) * s, 0)
             Dim dd
             dd = "Lat: " & data(3) & ", "
             dd = dd + "Lon: " & data(5) & cr
             dd = dd + "Altitude: " & hx & u & " "
 
-            Dim speed2x As Object = data(7)
+            Dim speed As Object = data(7)
 
-            Dim speedx As Double = FormatNumber((speed2x * speed2), 1)
+            Dim speedx As Double = FormatNumber((speed * speed2), 1)
             If m = False Then dd = dd & "Speed: " & speedx & " km/h" & cr
             If m = True Then dd = dd & "Speed: " & speedx & " MPH" & cr
             dd = dd & "Time: " & timex & cr
