@@ -115,7 +115,7 @@ Public Class Form1
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         On Error Resume Next
         Label2.Text = "AUTO"
-        Dim cr = Chr(13) & Chr(10)
+        Dim cr = vbCrLf
         Dim m As Object = MenuItem6.Checked
         Dim u As Object = "m"
         Dim s As Object = 1
@@ -187,7 +187,7 @@ Public Class Form1
         If x <> 0 Then
             If sx = False Then
                 sx = True
-                msgBeep(64)
+                msgBeep(MsgBoxStyle.Information)
             End If
 
         End If
@@ -334,7 +334,7 @@ Public Class Form1
         On Error Resume Next
         getdata()
         Label2.Text = comport
-        Dim cr = Chr(13) & Chr(10)
+        Dim cr = vbCrLf
         Dim m As Object = MenuItem6.Checked
         Dim u As Object = "m"
         Dim s As Object = 1
@@ -402,7 +402,7 @@ Public Class Form1
         If x <> 0 Then
             If sx = False Then
                 sx = True
-                msgBeep(64)
+                msgBeep(MsgBoxStyle.Information)
             End If
 
         End If

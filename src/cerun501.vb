@@ -47,7 +47,7 @@ Module cerun501
     End Sub
 
     ''' <summary>
-    ''' n is the handheld's sound type (64 information); the desktop has one beep for all.
+    ''' n is the handheld's sound type, such as MsgBoxStyle.Information; the desktop has one beep.
     ''' </summary>
     Sub msgBeep(ByVal n As Integer)
         Beep()
