@@ -1,4 +1,4 @@
-Public Class Jobs
+Public Class Bedienung
     Inherits Helfer
 
     <Fact>
